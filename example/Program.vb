@@ -14,9 +14,10 @@ Module Program
         Dim serializer As New XmlSerializer(GetType(TaxFreeFileUploadType))
         Dim writer As New StringWriter()
         serializer.Serialize(writer, upload)
-        Console.WriteLine(writer.ToString())
+        Dim xml As String = writer.ToString()
+        Console.WriteLine(xml)
         
-        Dim read As TaxFreeFileUploadType = CType(serializer.Deserialize(New StringReader(writer.ToString())), TaxFreeFileUploadType)
+        Dim read As TaxFreeFileUploadType = CType(serializer.Deserialize(New StringReader(xml)), TaxFreeFileUploadType)
         Console.WriteLine()
         Console.WriteLine("Seller: " & read.Seller.BusinessName)
         Console.WriteLine("Buyer: " & read.Buyer.Name)
