@@ -7,6 +7,11 @@ Imports System.Diagnostics
 Imports System.Xml.Serialization
 
 
+''' <summary>
+''' Root of the upload document; it is serialized as TaxFreeFileUpload, not under the class
+''' name. Child elements follow property declaration order, so reordering the properties
+''' reorders the XML. Properties set to Nothing are left out.
+''' </summary>
 <System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.1"),  _
  System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
@@ -15,11 +20,6 @@ Imports System.Xml.Serialization
  System.Xml.Serialization.XmlRootAttribute("TaxFreeFileUpload", [Namespace]:="http://servicos.portaldasfinancas.gov.pt/eTaxFree/TaxFreeFileUpload", IsNullable:=false)>  _
 Partial Public Class TaxFreeFileUploadType
     
-    ''' <summary>
-    ''' Root of the upload document; it is serialized as TaxFreeFileUpload, not under the class
-    ''' name. Child elements follow property declaration order, so reordering the properties
-    ''' reorders the XML. Properties set to Nothing are left out.
-    ''' </summary>
     Private sellerField As CompanyType
     
     Private buyerField As BuyerType
@@ -76,6 +76,9 @@ Partial Public Class TaxFreeFileUploadType
     End Property
 End Class
 
+''' <summary>
+''' Both members are plain elements that are left out when Nothing.
+''' </summary>
 <System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.1"),  _
  System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
@@ -83,9 +86,6 @@ End Class
  System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://servicos.portaldasfinancas.gov.pt/eTaxFree/TaxFreeFileUpload")>  _
 Partial Public Class CompanyType
     
-    ''' <summary>
-    ''' Both members are plain elements that are left out when Nothing.
-    ''' </summary>
     Private taxRegistrationNumberField As String
     
     Private businessNameField As String
@@ -186,6 +186,10 @@ Partial Public Class InvoiceLineType
     End Property
 End Class
 
+''' <summary>
+''' Both values are always written, so an unset tax line is sent as 0 and 0 rather than
+''' omitted.
+''' </summary>
 <System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.1"),  _
  System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
@@ -193,10 +197,6 @@ End Class
  System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://servicos.portaldasfinancas.gov.pt/eTaxFree/TaxFreeFileUpload")>  _
 Partial Public Class CalculatedTaxType
     
-    ''' <summary>
-    ''' Both values are always written, so an unset tax line is sent as 0 and 0 rather than
-    ''' omitted.
-    ''' </summary>
     Private taxPercentageField As Decimal
     
     Private taxAmountField As Decimal
@@ -220,6 +220,10 @@ Partial Public Class CalculatedTaxType
     End Property
 End Class
 
+''' <summary>
+''' A filled instance only reaches the XML through InvoiceType.Item, as the
+''' InvoiceIdentifiers choice.
+''' </summary>
 <System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.1"),  _
  System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
@@ -227,10 +231,6 @@ End Class
  System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://servicos.portaldasfinancas.gov.pt/eTaxFree/TaxFreeFileUpload")>  _
 Partial Public Class InvoiceIdentifiersType
     
-    ''' <summary>
-    ''' A filled instance only reaches the XML through InvoiceType.Item, as the
-    ''' InvoiceIdentifiers choice.
-    ''' </summary>
     Private invoiceNoField As String
     
     Private hashTerminationField As String
@@ -254,6 +254,10 @@ Partial Public Class InvoiceIdentifiersType
     End Property
 End Class
 
+''' <summary>
+''' Item, CalculatedTaxes and InvoiceLinesList may each be Nothing and are then not written.
+''' InvoiceDate, a value type, is always written.
+''' </summary>
 <System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.1"),  _
  System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
@@ -261,10 +265,6 @@ End Class
  System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://servicos.portaldasfinancas.gov.pt/eTaxFree/TaxFreeFileUpload")>  _
 Partial Public Class InvoiceType
     
-    ''' <summary>
-    ''' Item, CalculatedTaxes and InvoiceLinesList may each be Nothing and are then not written.
-    ''' InvoiceDate, a value type, is always written.
-    ''' </summary>
     Private itemField As Object
     
     Private invoiceType1Field As String
@@ -350,6 +350,10 @@ Partial Public Class InvoiceType
     End Property
 End Class
 
+''' <summary>
+''' RefundCompanyAutorization is optional through RefundCompanyAutorizationSpecified.
+''' TaxRegistrationNumber is written whenever it is not Nothing.
+''' </summary>
 <System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.1"),  _
  System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
@@ -357,10 +361,6 @@ End Class
  System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://servicos.portaldasfinancas.gov.pt/eTaxFree/TaxFreeFileUpload")>  _
 Partial Public Class RefundCompanyType
     
-    ''' <summary>
-    ''' RefundCompanyAutorization is optional through RefundCompanyAutorizationSpecified.
-    ''' TaxRegistrationNumber is written whenever it is not Nothing.
-    ''' </summary>
     Private taxRegistrationNumberField As String
     
     Private refundCompanyAutorizationField As RefundCompanyTypeRefundCompanyAutorization
@@ -405,6 +405,10 @@ Partial Public Class RefundCompanyType
     End Property
 End Class
 
+''' <summary>
+''' Each value-typed member has its own Specified flag, and RefundCompany is left out when
+''' Nothing, so a refund can be sent with any subset of its fields.
+''' </summary>
 <System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.1"),  _
  System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
@@ -412,10 +416,6 @@ End Class
  System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://servicos.portaldasfinancas.gov.pt/eTaxFree/TaxFreeFileUpload")>  _
 Partial Public Class RefundType
     
-    ''' <summary>
-    ''' Each value-typed member has its own Specified flag, and RefundCompany is left out when
-    ''' Nothing, so a refund can be sent with any subset of its fields.
-    ''' </summary>
     Private transactionTypeField As RefundTypeTransactionType
     
     ''' <summary>
@@ -482,6 +482,10 @@ Partial Public Class RefundType
     End Property
 End Class
 
+''' <summary>
+''' Type has no Specified flag and is always written. An unset value goes out as PASSAPORTE,
+''' the enum's first member.
+''' </summary>
 <System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.1"),  _
  System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
@@ -489,10 +493,6 @@ End Class
  System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://servicos.portaldasfinancas.gov.pt/eTaxFree/TaxFreeFileUpload")>  _
 Partial Public Class IdentityDocType
     
-    ''' <summary>
-    ''' Type has no Specified flag and is always written. An unset value goes out as PASSAPORTE,
-    ''' the enum's first member.
-    ''' </summary>
     Private typeField As IdentityDocTypeType
     
     Private numberField As String
@@ -527,6 +527,11 @@ Partial Public Class IdentityDocType
     End Property
 End Class
 
+''' <summary>
+''' A buyer left with IdentityDoc as Nothing produces no IdentityDoc element. BirthDate is
+''' optional through BirthDateSpecified, and the other members are written whenever they are
+''' not Nothing.
+''' </summary>
 <System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.1"),  _
  System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
@@ -534,11 +539,6 @@ End Class
  System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://servicos.portaldasfinancas.gov.pt/eTaxFree/TaxFreeFileUpload")>  _
 Partial Public Class BuyerType
     
-    ''' <summary>
-    ''' A buyer left with IdentityDoc as Nothing produces no IdentityDoc element. BirthDate is
-    ''' optional through BirthDateSpecified, and the other members are written whenever they are
-    ''' not Nothing.
-    ''' </summary>
     Private nameField As String
     
     Private identityDocField As IdentityDocType
