@@ -278,8 +278,7 @@ Partial Public Class InvoiceType
     ''' <summary>
     ''' The runtime type of the assigned object picks the element name: an
     ''' InvoiceIdentifiersType is written as InvoiceIdentifiers and a String as ATCUD. Any other
-    ''' type makes serialization fail. Nothing makes the serializer write this element when the
-    ''' value is Nothing.
+    ''' type makes serialization fail. When the value is Nothing, no element is written.
     ''' </summary>
     <System.Xml.Serialization.XmlElementAttribute("InvoiceIdentifiers", GetType(InvoiceIdentifiersType)),  _
      System.Xml.Serialization.XmlElementAttribute("ATCUD", GetType(String))>  _
